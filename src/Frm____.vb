@@ -21,7 +21,7 @@ Public Class Frm现金盘点
                 账户.Items.Add(Myreader.Item("账户"))
             Loop
             Myreader.Close()
-            ' Setting SelectedIndex raises TextChanged, so the journal row is filled on load.
+            ' Setting SelectedIndex raises SelectedIndexChanged, so the journal row is filled on load.
             If 账户.Items.Count > 0 Then 账户.SelectedIndex = 0
 
             Dim Rg As C1.Win.C1FlexGrid.CellRange = Me.C1FlexGrid1.GetCellRange(1, 4)
@@ -70,7 +70,7 @@ Public Class Frm现金盘点
         End Try
     End Sub
 
-    Private Sub 账户_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 账户.TextChanged, 截止日期.ValueChanged
+    Private Sub 账户_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 账户.SelectedIndexChanged, 截止日期.ValueChanged
         Try
             '清空表格
             C1FlexGrid1.GetCellRange(1, 4).Clear(C1.Win.C1FlexGrid.ClearFlags.Style)
