@@ -12,7 +12,6 @@ Public Class FrmMdi
         MainMenuStrip = Menu
         IsMdiContainer = True
         Text = "jalvilor"
-        WindowState = FormWindowState.Maximized
     End Sub
 
     Private Sub FrmMdi_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
