@@ -73,8 +73,8 @@ Public Class Frm现金盘点
     Private Sub 账户_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 账户.SelectedIndexChanged, 截止日期.ValueChanged
         Try
             '清空表格
-            C1FlexGrid1.GetCellRange(1, 4).Clear(C1.Win.C1FlexGrid.ClearFlags.Style)
-            C1FlexGrid1.GetCellRange(3, 4).Clear(C1.Win.C1FlexGrid.ClearFlags.Style)
+            C1FlexGrid1.GetCellRange(1, 4).Clear(C1.Win.C1FlexGrid.ClearFlags.All)
+            C1FlexGrid1.GetCellRange(3, 4).Clear(C1.Win.C1FlexGrid.ClearFlags.All)
 
             Dim DT As New Data.DataTable
             DT.TableName = "现金盘点"

@@ -27,7 +27,7 @@ Namespace Global.C1.Win.C1FlexGrid
     Public Enum FocusRectEnum : None : End Enum
     Public Enum HighLightEnum : Never : End Enum
     Public Enum SelectionModeEnum : Cell : End Enum
-    Public Enum ClearFlags : Style : End Enum
+    Public Enum ClearFlags : Style = 1 : Content = 2 : All = 3 : End Enum
 
     Public Class CellRange
         Public r1, c1 As Integer
@@ -41,7 +41,8 @@ Namespace Global.C1.Win.C1FlexGrid
         End Property
 
         Public Sub Clear(ByVal Flags As ClearFlags)
-            Grid(c1, r1).Style = Nothing
+            If Flags And ClearFlags.Style Then Grid(c1, r1).Style = Nothing
+            If Flags And ClearFlags.Content Then Grid(c1, r1).Value = Nothing
         End Sub
     End Class
 

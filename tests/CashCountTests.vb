@@ -41,11 +41,18 @@ Public Class CashCountTests
     End Sub
 
     <Fact>
-    Public Sub ChangingDateOrAccountRecomputesTheJournalRow()
+    Public Sub ChangingDateOrAccountRecomputesTheJournalRowAndClearsTheCount()
         Using Frm As New Frm现金盘点
             Frm.Show()
+            Dim Grid = Frm.C1FlexGrid1
+            Grid.CurrentCell = Grid(4, 1)
+            Grid.BeginEdit(True)
+            Grid.EditingControl.Text = "500"
+            Grid.EndEdit()
             Frm.截止日期.Value = Date.Today.AddDays(-1)
             Assert.Equal({100.0, 500, 200, 400}, Journal(Frm))
+            Assert.Null(Grid.Rows(1).Item("本日余额"))
+            Assert.Null(Grid.Rows(3).Item("本日余额"))
             Frm.账户.SelectedIndex = 1
             Assert.Equal({0.0, 0, 0, 0}, Journal(Frm))
         End Using
