@@ -31,6 +31,14 @@ Public Class CashCountTests
         Return Enumerable.Range(1, 4).Select(Function(C) CDbl(Frm.C1FlexGrid1.Rows(2).Item(C))).ToArray()
     End Function
 
+    ''' <summary>Types the counted cash into its cell, as the user does.</summary>
+    Private Shared Sub TypeCount(ByVal Grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal Cash As String)
+        Grid.CurrentCell = Grid(4, 1)
+        Assert.True(Grid.BeginEdit(True))
+        Grid.EditingControl.Text = Cash
+        Grid.EndEdit()
+    End Sub
+
     <Fact>
     Public Sub OpeningListsEnabledCashAccountsAndFillsTheFirstJournalRow()
         Using Frm As New Frm现金盘点
@@ -45,10 +53,7 @@ Public Class CashCountTests
         Using Frm As New Frm现金盘点
             Frm.Show()
             Dim Grid = Frm.C1FlexGrid1
-            Grid.CurrentCell = Grid(4, 1)
-            Grid.BeginEdit(True)
-            Grid.EditingControl.Text = "500"
-            Grid.EndEdit()
+            TypeCount(Grid, "500")
             Frm.截止日期.Value = Date.Today.AddDays(-1)
             Assert.Equal({100.0, 500, 200, 400}, Journal(Frm))
             Assert.Null(Grid.Rows(1).Item("本日余额"))
@@ -66,10 +71,7 @@ Public Class CashCountTests
             For Each Count In {New With {.Cash = "500", .Difference = 50.0, .Colour = Color.SteelBlue},
                                New With {.Cash = "400", .Difference = -50.0, .Colour = Color.Red},
                                New With {.Cash = "450", .Difference = 0.0, .Colour = SystemColors.WindowText}}
-                Grid.CurrentCell = Grid(4, 1)
-                Assert.True(Grid.BeginEdit(True))
-                Grid.EditingControl.Text = Count.Cash
-                Grid.EndEdit()
+                TypeCount(Grid, Count.Cash)
                 Assert.Equal(Count.Difference, CDbl(Grid.Rows(3).Item("本日余额")))
                 Assert.Equal(Count.Colour, Grid(4, 3).Style.ForeColor)
             Next
