@@ -70,7 +70,7 @@ Public Class Frm现金盘点
         End Try
     End Sub
 
-    Private Sub 账户_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 账户.SelectedIndexChanged, 截止日期.ValueChanged
+    Private Sub 账户_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 账户.SelectedIndexChanged, 截止日期.ValueChanged
         Try
             '清空表格
             C1FlexGrid1.GetCellRange(1, 4).Clear(C1.Win.C1FlexGrid.ClearFlags.All)
