@@ -24,8 +24,7 @@ Public Class Frm现金盘点
             ' Setting SelectedIndex raises SelectedIndexChanged, so the journal row is filled on load.
             If 账户.Items.Count > 0 Then 账户.SelectedIndex = 0
 
-            Dim Rg As C1.Win.C1FlexGrid.CellRange = Me.C1FlexGrid1.GetCellRange(1, 4)
-            Rg.StyleNew.BackColor = Color.White
+            C1FlexGrid1.GetCellRange(1, 4).StyleNew.BackColor = Color.White
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -40,14 +39,11 @@ Public Class Frm现金盘点
                 C1FlexGrid1.Rows(3).Item("本日余额") = C1FlexGrid1.Rows(1).Item("本日余额") - C1FlexGrid1.Rows(2).Item("本日余额")
                 Select Case C1FlexGrid1.Rows(3).Item("本日余额")
                     Case 0
-                        Dim Rg As C1.Win.C1FlexGrid.CellRange = Me.C1FlexGrid1.GetCellRange(3, 4)
-                        Rg.StyleNew.ForeColor = SystemColors.WindowText
+                        C1FlexGrid1.GetCellRange(3, 4).StyleNew.ForeColor = SystemColors.WindowText
                     Case Is > 0
-                        Dim Rg As C1.Win.C1FlexGrid.CellRange = Me.C1FlexGrid1.GetCellRange(3, 4)
-                        Rg.StyleNew.ForeColor = Color.SteelBlue
+                        C1FlexGrid1.GetCellRange(3, 4).StyleNew.ForeColor = Color.SteelBlue
                     Case Is < 0
-                        Dim Rg As C1.Win.C1FlexGrid.CellRange = Me.C1FlexGrid1.GetCellRange(3, 4)
-                        Rg.StyleNew.ForeColor = Color.Red
+                        C1FlexGrid1.GetCellRange(3, 4).StyleNew.ForeColor = Color.Red
                 End Select
             End If
         Catch ex As Exception
