@@ -53,7 +53,6 @@ Namespace Global.C1.Win.C1FlexGrid
 
     Public Class RowColEventArgs
         Inherits EventArgs
-        Public Row, Col As Integer
     End Class
 
     Public Class Row
@@ -132,10 +131,7 @@ Namespace Global.C1.Win.C1FlexGrid
         ''' The grid's text form of its columns: "count,fixed,...,Columns:" then, split by tabs,
         ''' index{Width:..;Name:"..";Caption:"..";} for each column that has settings.
         ''' </summary>
-        Public Property ColumnInfo As String
-            Get
-                Return Nothing
-            End Get
+        Public WriteOnly Property ColumnInfo As String
             Set(ByVal value As String)
                 ColumnCount = CInt(value.Split(","c)(0))
                 For Each Col As Match In Regex.Matches(value, "(\d+)\{([^}]*)\}")
@@ -199,7 +195,7 @@ Namespace Global.C1.Win.C1FlexGrid
 
         Protected Overrides Sub OnCellEndEdit(ByVal e As DataGridViewCellEventArgs)
             MyBase.OnCellEndEdit(e)
-            RaiseEvent AfterEdit(Me, New RowColEventArgs With {.Row = e.RowIndex, .Col = e.ColumnIndex})
+            RaiseEvent AfterEdit(Me, New RowColEventArgs)
         End Sub
 
         ''' <summary>Enter opens the current cell's editor where it may be edited.</summary>
